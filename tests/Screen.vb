@@ -1,0 +1,124 @@
+Imports System.Reflection
+Imports System.Threading
+Imports System.Xml.Linq
+Imports GrapeCity.Win.MultiRow
+Imports Npgsql
+
+''' <summary>
+''' Opens the main window as the program does, on a UI thread of its own, with the tests' settings and
+''' data; answers the dialogs it opens as a person would and records the messages it shows.
+''' </summary>
+Friend Class Screen
+    Public Shared ReadOnly Dir As String = AppDomain.CurrentDomain.BaseDirectory
+    Public Shared ReadOnly Connection As String = CStr(XDocument.Load(Path.Combine(Dir, "data", "settings.xml")).Root.Element("接続"))
+    Public ReadOnly Messages As New List(Of String)
+    ''' <summary>Handlers for the dialogs to come, in order; each returns True when it took the dialog.</summary>
+    Public ReadOnly Dialogs As New List(Of Func(Of Form, Boolean))
+    ''' <summary>How message boxes are answered when no handler takes them.</summary>
+    Public Answer As DialogResult = DialogResult.Yes
+    Public Form As mFrmH0535MT
+    Private ReadOnly mSeen As New HashSet(Of Form)
+
+    ''' <summary>Runs body with the main window open; settings edits the settings file first.</summary>
+    Public Shared Sub Run(ByVal body As Action(Of Screen), Optional ByVal settings As Action(Of XElement) = Nothing)
+        Dim scr As New Screen
+        Dim xml As XDocument = XDocument.Load(Path.Combine(Dir, "data", "settings.xml"))
+        If settings IsNot Nothing Then settings(xml.Root)
+        ' The program reads its settings beside the running exe: here the test host.
+        Directory.CreateDirectory(Path.Combine(Application.StartupPath, "INI"))
+        xml.Save(Path.Combine(Application.StartupPath, "INI", "初期設定.xml"))
+        Sql(File.ReadAllText(Path.Combine(Dir, "data", "data.sql")))
+        gobjCommDB = New clsCommDB.mclsCommDB : gobjTENPO = New clsTENPO.mclsTENPO : gobjTanto = New clsTANTO.mclsTANTO
+        gobjTANKA = New clsTANKA.mclsTANKA : gobjSNAME = New clsSNAME.mclsSNAME : gobjSSNAME = New clsSSNAME.mclsSSNAME
+        gFrmMs_Get = New frmMASTER_GET.mfrmMASTER_GET : gobjKMF = New clsKMF.mclsKMF
+        gdtbTANKA = New DataTable : gdtbPrint = New DataTable
+
+        Dim failure As Exception = Nothing
+        Dim ui As New Thread(
+            Sub()
+                Dim watch As New System.Windows.Forms.Timer With {.Interval = 40}
+                AddHandler watch.Tick, AddressOf scr.Watch
+                watch.Start()
+                Try
+                    scr.Form = New mFrmH0535MT
+                    scr.Form.Show()
+                    Pump()
+                    body(scr)
+                Catch ex As Exception
+                    failure = ex
+                Finally
+                    If Not scr.Form.IsDisposed Then scr.Form.Close()
+                    watch.Stop()
+                    Pump()
+                End Try
+            End Sub)
+        ui.SetApartmentState(ApartmentState.STA)
+        ui.Start()
+        ui.Join()
+        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+    End Sub
+
+    Public Shared Sub Pump(Optional ByVal times As Integer = 10)
+        For i As Integer = 1 To times
+            Application.DoEvents()
+            Thread.Sleep(10)
+        Next
+    End Sub
+
+    Public Shared Function Sql(ByVal text As String) As Object
+        Using cnn As New NpgsqlConnection(Connection)
+            cnn.Open()
+            Return New NpgsqlCommand(text, cnn).ExecuteScalar()
+        End Using
+    End Function
+
+    ''' <summary>Takes each newly opened dialog: the first handler that wants it, else a message box is answered with Answer.</summary>
+    Private Sub Watch(ByVal sender As Object, ByVal e As EventArgs)
+        For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If frm Is Form OrElse Not frm.Visible OrElse mSeen.Contains(frm) Then Continue For
+            mSeen.Add(frm)
+            Dim handler As Func(Of Form, Boolean) = Dialogs.FirstOrDefault(Function(h) h(frm))
+            If handler IsNot Nothing Then
+                Dialogs.Remove(handler)
+            ElseIf frm.GetType().Name = "MessageBoxForm" Then
+                Messages.Add(CStr(frm.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frm)))
+                Dim btn As Button = All(Of Button)(frm).FirstOrDefault(Function(b) b.DialogResult = Answer)
+                If btn Is Nothing Then btn = All(Of Button)(frm).First()
+                btn.PerformClick()
+            End If
+        Next
+        mSeen.RemoveWhere(Function(f) Not f.Visible)
+    End Sub
+
+    ''' <summary>Every control of type T inside ctl.</summary>
+    Public Shared Function All(Of T As Control)(ByVal ctl As Control) As IEnumerable(Of T)
+        Return ctl.Controls.Cast(Of Control).SelectMany(Function(c) If(TypeOf c Is T, {c}, {}).Concat(All(Of T)(c))).Cast(Of T)
+    End Function
+
+    ''' <summary>A key pressed on the main window.</summary>
+    Public Sub Key(ByVal keyData As Keys)
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Form, {New KeyEventArgs(keyData)})
+        Pump()
+    End Sub
+
+    ''' <summary>Types text into a box and leaves it, as the Tab key would.</summary>
+    Public Sub Type(ByVal box As TextBox, ByVal text As String)
+        box.Focus()
+        box.Text = text
+        Form.SelectNextControl(box, True, True, True, True)
+        Pump()
+    End Sub
+
+    Public ReadOnly Property Grid As GcMultiRow
+        Get
+            Return CType(Form.Controls.Find("MrsTANKA", True)(0), GcMultiRow)
+        End Get
+    End Property
+
+    ''' <summary>The header panel's shown texts.</summary>
+    Public ReadOnly Property Header As String
+        Get
+            Return String.Join("|", All(Of Label)(Form.CntHP).Select(Function(l) l.Text))
+        End Get
+    End Property
+End Class
