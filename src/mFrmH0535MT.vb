@@ -86,13 +86,13 @@ Public Class mFrmH0535MT
             'COMMON共通初期処理
             If gobjCommDB.pfc共通開始(Nothing) = False Then
                 MessageBox.Show("プログラム開始できませんでした。強制終了します。", "確認", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                Exit Sub
+                End
             End If
 
             'データベースオープンチェック
             If gobjCommDB.pfcDBOpen = False Then
                 MessageBox.Show("データベースに接続できませんでした。強制終了します。", "確認", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                Exit Sub
+                End
             End If
 
             '使用するクラスのコネクションプロパティに格納

@@ -20,13 +20,22 @@ Friend Class Screen
     Private ReadOnly mSeen As New HashSet(Of Form)
 
     ''' <summary>Runs body with the main window open; settings edits the settings file first.</summary>
-    Public Shared Sub Run(ByVal body As Action(Of Screen), Optional ByVal settings As Action(Of XElement) = Nothing)
+    ''' <summary>The settings file the program reads beside the running exe: here the test host.</summary>
+    Public Shared ReadOnly SettingsFile As String = Path.Combine(Application.StartupPath, "INI", "初期設定.xml")
+
+    ''' <summary>
+    ''' Runs body with the main window open; settings edits the settings file first, or rawSettings
+    ''' replaces it; dialogs take the dialogs of the start.
+    ''' </summary>
+    Public Shared Sub Run(ByVal body As Action(Of Screen), Optional ByVal settings As Action(Of XElement) = Nothing, Optional ByVal rawSettings As String = Nothing,
+                          Optional ByVal dialogs() As Func(Of Form, Boolean) = Nothing)
         Dim scr As New Screen
+        If dialogs IsNot Nothing Then scr.Dialogs.AddRange(dialogs)
         Dim xml As XDocument = XDocument.Load(Path.Combine(Dir, "data", "settings.xml"))
         If settings IsNot Nothing Then settings(xml.Root)
-        ' The program reads its settings beside the running exe: here the test host.
-        Directory.CreateDirectory(Path.Combine(Application.StartupPath, "INI"))
-        xml.Save(Path.Combine(Application.StartupPath, "INI", "初期設定.xml"))
+        Directory.CreateDirectory(Path.GetDirectoryName(SettingsFile))
+        xml.Save(SettingsFile)
+        If rawSettings IsNot Nothing Then File.WriteAllText(SettingsFile, rawSettings)
         Sql(File.ReadAllText(Path.Combine(Dir, "data", "data.sql")))
         gobjCommDB = New clsCommDB.mclsCommDB : gobjTENPO = New clsTENPO.mclsTENPO : gobjTanto = New clsTANTO.mclsTANTO
         gobjTANKA = New clsTANKA.mclsTANKA : gobjSNAME = New clsSNAME.mclsSNAME : gobjSSNAME = New clsSSNAME.mclsSSNAME
@@ -76,11 +85,12 @@ Friend Class Screen
     Private Sub Watch(ByVal sender As Object, ByVal e As EventArgs)
         For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
             If frm Is Form OrElse Not frm.Visible OrElse mSeen.Contains(frm) Then Continue For
-            mSeen.Add(frm)
             Dim handler As Func(Of Form, Boolean) = Dialogs.FirstOrDefault(Function(h) h(frm))
             If handler IsNot Nothing Then
                 Dialogs.Remove(handler)
+                mSeen.Add(frm)
             ElseIf frm.GetType().Name = "MessageBoxForm" Then
+                mSeen.Add(frm)
                 Messages.Add(CStr(frm.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frm)))
                 Dim btn As Button = All(Of Button)(frm).FirstOrDefault(Function(b) b.DialogResult = Answer)
                 If btn Is Nothing Then btn = All(Of Button)(frm).First()
@@ -97,7 +107,7 @@ Friend Class Screen
 
     ''' <summary>A key pressed on the main window.</summary>
     Public Sub Key(ByVal keyData As Keys)
-        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Form, {New KeyEventArgs(keyData)})
+        Raise(Form, "OnKeyDown", New KeyEventArgs(keyData))
         Pump()
     End Sub
 
@@ -122,3 +132,44 @@ Friend Class Screen
         End Get
     End Property
 End Class
+
+''' <summary>What a person does in the program's dialogs.</summary>
+Friend Module Person
+    ''' <summary>Types a password and presses OK, in the password dialog.</summary>
+    Public Function Password(ByVal text As String) As Func(Of Form, Boolean)
+        Return Function(f)
+                   If TypeOf f IsNot cls共通.mFrmPassWord Then Return False
+                   Screen.All(Of TextBox)(f).First().Text = text
+                   Screen.All(Of Button)(f).First().PerformClick()
+                   Return True
+               End Function
+    End Function
+
+    ''' <summary>Double-clicks the code in the master lookup, or closes it without a pick when code is 0.</summary>
+    Public Function Pick(ByVal code As Long) As Func(Of Form, Boolean)
+        Return Function(f)
+                   Dim lst As ListView = Screen.All(Of ListView)(f).FirstOrDefault()
+                   If TypeOf f IsNot frmMASTER_GET.mfrmMASTER_GET OrElse lst.Items.Count = 0 Then Return False
+                   If code = 0 Then f.Close() : Return True
+                   lst.Items.Cast(Of ListViewItem).First(Function(i) i.Text = CStr(code)).Selected = True
+                   Raise(lst, "OnDoubleClick", EventArgs.Empty)
+                   Return True
+               End Function
+    End Function
+
+    ''' <summary>Types a file name into the save dialog and presses Save.</summary>
+    Public Function SaveAs(ByVal fileName As String) As Func(Of Form, Boolean)
+        Return Function(f)
+                   Dim btn As Button = Screen.All(Of Button)(f).FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Save")
+                   If btn Is Nothing Then Return False
+                   Screen.All(Of ComboBox)(f).First(Function(c) c.Text.Contains("_H0535MT.")).Text = fileName
+                   btn.PerformClick()
+                   Return True
+               End Function
+    End Function
+
+    ''' <summary>Raises a control's event through its protected On... method.</summary>
+    Public Sub Raise(ByVal ctl As Control, ByVal method As String, ByVal e As EventArgs)
+        ctl.GetType().GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(ctl, {e})
+    End Sub
+End Module
