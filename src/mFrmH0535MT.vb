@@ -1515,6 +1515,7 @@ Public Class mFrmH0535MT
         Dim intMaxRow As Integer = 0
 
         '初期設定
+        MrsTANKA.RowCount = 0       '前の顧客の行を残さない
         If gdtbTANKA.Rows.Count = 0 Then
             MrsTANKA.RowCount = 1
             CntFP.mcntFPintF_FUNC(12) = True

@@ -119,6 +119,27 @@ Friend Class Screen
         Pump()
     End Sub
 
+    ''' <summary>Types text into a grid cell and ends the edit, as Enter would.</summary>
+    Public Sub Edit(ByVal row As Integer, ByVal cellName As String, ByVal text As String)
+        Grid.Focus()
+        Grid.CurrentCell = Grid.Rows(row).Cells(cellName)
+        Pump()
+        Grid.BeginEdit(True)
+        Grid.EditingControl.Text = text
+        Grid.EndEdit()
+        Pump()
+    End Sub
+
+    ''' <summary>Clicks a grid cell.</summary>
+    Public Sub Click(ByVal row As Integer, ByVal cellName As String)
+        Raise(Grid, "OnCellClick", New DataGridViewCellEventArgs(Grid.Columns(cellName).Index, row))
+        Pump()
+    End Sub
+
+    Public Function Cell(ByVal row As Integer, ByVal cellName As String) As String
+        Return CStr(Grid.Item(row, cellName).Value)
+    End Function
+
     Public ReadOnly Property Grid As GcMultiRow
         Get
             Return CType(Form.Controls.Find("MrsTANKA", True)(0), GcMultiRow)
