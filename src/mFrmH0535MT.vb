@@ -881,7 +881,7 @@ Public Class mFrmH0535MT
 
                 ' Zero is stored as 0000/00/00 without the date check, because IsDate would reject
                 ' it.
-                If CInt(strDate) = 0 Then
+                If IsNumeric(strDate) AndAlso CInt(strDate) = 0 Then
                     MrsTANKA.Item(intRow, "STDATE1").Value = "0000/00/00"
                 ElseIf IsNumeric(strDate) Then
                     intDate = FncDATE_SetUp(CInt(strDate))
@@ -907,7 +907,7 @@ Public Class mFrmH0535MT
                 strDate = Replace(MrsTANKA.Item(intRow, strColNm).Value, "/", "")
                 ' 99999999 is stored as 9999/99/99 without the date check, because IsDate would
                 ' reject it.
-                If CInt(strDate) = 99999999 Then
+                If IsNumeric(strDate) AndAlso CInt(strDate) = 99999999 Then
                     MrsTANKA.Item(intRow, "EDDATE1").Value = "9999/99/99"
                 ElseIf IsNumeric(strDate) Then
                     intDate = FncDATE_SetUp(CInt(strDate))

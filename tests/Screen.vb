@@ -4,6 +4,9 @@ Imports System.Xml.Linq
 Imports GrapeCity.Win.MultiRow
 Imports Npgsql
 
+' The tests share the settings file and the database: one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Opens the main window as the program does, on a UI thread of its own, with the tests' settings and
 ''' data; answers the dialogs it opens as a person would and records the messages it shows.
@@ -119,14 +122,14 @@ Friend Class Screen
         Pump()
     End Sub
 
-    ''' <summary>Types text into a grid cell and ends the edit, as Enter would.</summary>
+    ''' <summary>Goes to a grid cell, types text into it and presses Enter.</summary>
     Public Sub Edit(ByVal row As Integer, ByVal cellName As String, ByVal text As String)
         Grid.Focus()
         Grid.CurrentCell = Grid.Rows(row).Cells(cellName)
         Pump()
         Grid.BeginEdit(True)
         Grid.EditingControl.Text = text
-        Grid.EndEdit()
+        GetType(GcMultiRow).GetMethod("ProcessDialogKey", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Grid, {Keys.Enter})
         Pump()
     End Sub
 
