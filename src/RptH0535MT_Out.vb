@@ -20,8 +20,8 @@ Public Class RptH0535MT_Out
 
         Dim strTitle() As String = {"商品コード", "商品名称", "開始日付", "終了日付", "売価（抜き）", "売価（込み）"}
         Dim strField() As String = {"JAN", "NM", "STDATE1", "EDDATE1", "BTANKA1", "CTANKA1"}
-        Dim sngX() As Single = {0, 90, 300, 360, 420, 473}
-        Dim sngW() As Single = {86, 206, 58, 58, 50, 50}
+        Dim sngX() As Single = {0, 90, 276, 338, 400, 465}
+        Dim sngW() As Single = {86, 182, 58, 58, 58, 58}
         For i As Integer = 0 To 5
             Dim align As StringAlignment = If(i >= 4, StringAlignment.Far, StringAlignment.Near)
             PageHeader.Add(New ReportField(sngX(i), 80, sngW(i), 18, strTitle(i), align, 9, True))

@@ -95,7 +95,7 @@ Friend Class Screen
             ElseIf frm.GetType().Name = "MessageBoxForm" Then
                 mSeen.Add(frm)
                 Messages.Add(CStr(frm.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frm)))
-                Dim btn As Button = All(Of Button)(frm).FirstOrDefault(Function(b) b.DialogResult = Answer)
+                Dim btn As Button = All(Of Button)(frm).FirstOrDefault(Function(b) b.Text.Replace("&", "") = Answer.ToString())
                 If btn Is Nothing Then btn = All(Of Button)(frm).First()
                 btn.PerformClick()
             End If
