@@ -43,7 +43,7 @@ Friend Class Screen
         gobjCommDB = New clsCommDB.mclsCommDB : gobjTENPO = New clsTENPO.mclsTENPO : gobjTanto = New clsTANTO.mclsTANTO
         gobjTANKA = New clsTANKA.mclsTANKA : gobjSNAME = New clsSNAME.mclsSNAME : gobjSSNAME = New clsSSNAME.mclsSSNAME
         gFrmMs_Get = New frmMASTER_GET.mfrmMASTER_GET : gobjKMF = New clsKMF.mclsKMF
-        gdtbTANKA = New DataTable : gdtbPrint = New DataTable
+        gdtbTANKA = New DataTable : gdtbPrint = New DataTable : gobjPassWord = New cls共通.mFrmPassWord
 
         Dim failure As Exception = Nothing
         Dim ui As New Thread(
