@@ -97,25 +97,43 @@ Namespace GrapeCity.ActiveReports
         End Sub
     End Class
 
+    ''' <summary>
+    ''' Draws on a Graphics in its own units, sngScale of them a point from ptOrigin, fonts at sngZoom.
+    ''' Text goes at a point, aligned by its measured size, sngTextScale units a point: Mono's print
+    ''' surface places text in points whatever its units, and misplaces it in a layout rectangle.
+    ''' </summary>
     Friend Class GdiCanvas
         Implements IPageCanvas
         Private ReadOnly g As Graphics
+        Private ReadOnly mptOrigin As PointF
+        Private ReadOnly msngScale, msngZoom, msngTextScale As Single
 
-        Public Sub New(ByVal g As Graphics)
+        Public Sub New(ByVal g As Graphics, ByVal ptOrigin As PointF, ByVal sngScale As Single, ByVal sngZoom As Single, Optional ByVal sngTextScale As Single = 0)
             Me.g = g
-            g.PageUnit = GraphicsUnit.Point
+            mptOrigin = ptOrigin
+            msngScale = sngScale
+            msngZoom = sngZoom
+            msngTextScale = If(sngTextScale = 0, sngScale, sngTextScale)
         End Sub
 
         Public Sub DrawText(ByVal f As ReportField) Implements IPageCanvas.DrawText
-            Using fnt As New Font("IPAGothic", f.FontSize, If(f.Bold, FontStyle.Bold, FontStyle.Regular), GraphicsUnit.Point),
-                  fmt As New StringFormat(StringFormatFlags.NoWrap) With {.Alignment = f.Align, .LineAlignment = StringAlignment.Center}
-                g.DrawString(f.Text, fnt, Brushes.Black, f.Bounds, fmt)
+            Using fnt As New Font("IPAGothic", f.FontSize * msngZoom, If(f.Bold, FontStyle.Bold, FontStyle.Regular), GraphicsUnit.Point)
+                Dim sz As SizeF = g.MeasureString(f.Text, fnt)
+                Dim r As New RectangleF(mptOrigin.X + f.Bounds.X * msngTextScale, mptOrigin.Y + f.Bounds.Y * msngTextScale, f.Bounds.Width * msngTextScale, f.Bounds.Height * msngTextScale)
+                Dim x As Single = If(f.Align = StringAlignment.Far, r.Right - sz.Width, If(f.Align = StringAlignment.Center, r.X + (r.Width - sz.Width) / 2, r.X))
+                g.DrawString(f.Text, fnt, Brushes.Black, x, r.Y + (r.Height - sz.Height) / 2)
             End Using
         End Sub
 
         Public Sub DrawLine(ByVal f As ReportField) Implements IPageCanvas.DrawLine
-            g.DrawLine(Pens.Black, f.Bounds.Left, f.Bounds.Top, f.Bounds.Right, f.Bounds.Top)
+            Dim r As RectangleF = Place(f.Bounds)
+            g.DrawLine(Pens.Black, r.Left, r.Top, r.Right, r.Top)
         End Sub
+
+        ''' <summary>A rectangle in points on the page, in the Graphics' units.</summary>
+        Public Function Place(ByVal r As RectangleF) As RectangleF
+            Return New RectangleF(mptOrigin.X + r.X * msngScale, mptOrigin.Y + r.Y * msngScale, r.Width * msngScale, r.Height * msngScale)
+        End Function
     End Class
 
     ''' <summary>The document's printer: prints its pages, those of the PrintRange chosen.</summary>
@@ -144,7 +162,7 @@ Namespace GrapeCity.ActiveReports
 
         Protected Overrides Sub OnPrintPage(ByVal e As PrintPageEventArgs)
             Dim intLast As Integer = If(PrinterSettings.PrintRange = PrintRange.SomePages, PrinterSettings.ToPage, mDoc.PageList.Count) - 1
-            mDoc.DrawPage(mintPage, New GdiCanvas(e.Graphics))
+            mDoc.DrawPage(mintPage, New GdiCanvas(e.Graphics, PointF.Empty, 100 / 72, 72 / 100, 1))  ' lines in hundredths of an inch, text in points
             mintPage += 1
             e.HasMorePages = mintPage <= intLast
             MyBase.OnPrintPage(e)
@@ -243,14 +261,11 @@ Namespace GrapeCity.ActiveReports.Viewer.Win
             MyBase.OnPaint(e)
             If mDoc Is Nothing Then Exit Sub
             For i As Integer = 0 To mDoc.Pages.Count - 1
-                Dim st As Drawing2D.GraphicsState = e.Graphics.Save()
-                e.Graphics.TranslateTransform(AutoScrollPosition.X + 10, AutoScrollPosition.Y + Toolbar.ToolStrip.Height + 10 + i * (SectionReport.PageHeight + 10) * PageScale)
-                e.Graphics.ScaleTransform(mSettings.Zoom, mSettings.Zoom)
-                Dim canvas As New GdiCanvas(e.Graphics)
-                e.Graphics.FillRectangle(Brushes.White, 0, 0, SectionReport.PageWidth, SectionReport.PageHeight)
-                e.Graphics.DrawRectangle(Pens.Gray, 0, 0, SectionReport.PageWidth, SectionReport.PageHeight)
+                Dim canvas As New GdiCanvas(e.Graphics, New PointF(AutoScrollPosition.X + 10, AutoScrollPosition.Y + Toolbar.ToolStrip.Height + 10 + i * (SectionReport.PageHeight + 10) * PageScale), PageScale, mSettings.Zoom)
+                Dim rctPage As RectangleF = canvas.Place(New RectangleF(0, 0, SectionReport.PageWidth, SectionReport.PageHeight))
+                e.Graphics.FillRectangle(Brushes.White, rctPage)
+                e.Graphics.DrawRectangle(Pens.Gray, rctPage.X, rctPage.Y, rctPage.Width, rctPage.Height)
                 mDoc.DrawPage(i, canvas)
-                e.Graphics.Restore(st)
             Next
         End Sub
     End Class
