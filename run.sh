@@ -19,6 +19,13 @@ if ! "$BIN/pg_isready" -h localhost -p $PORT -q; then
   as_pg "'$BIN/pg_ctl' -D '$PGDIR' -l '$PGDIR/log' -o '-p $PORT -k /tmp -c listen_addresses=localhost' -w start >/dev/null"
 fi
 
+# A printer (F6, F9): Debian's cups-pdf writes each job as a PDF into ~/PDF.
+if ! lpstat -p PDF >/dev/null 2>&1 && [ -x /usr/sbin/cupsd ] && [ "$(id -u)" = 0 ]; then
+  pgrep -x cupsd >/dev/null || /usr/sbin/cupsd
+  sleep 1
+  lpadmin -p PDF -v cups-pdf:/ -E -m lsb/usr/cups-pdf/CUPS-PDF_opt.ppd 2>/dev/null && lpadmin -d PDF
+fi
+
 db=h0535mt
 [ "${1:-}" = test ] && db=h0535mt_test
 if [ "${1:-}" = test ] || ! sql -d $db -c "SELECT 1" >/dev/null 2>&1; then

@@ -99,4 +99,33 @@ Public Class OutputTests
                        Assert.Equal(1, s.Dialogs.Count)
                    End Sub, settings:=Sub(x) x.SetElementValue("実行チェック", "1"))
     End Sub
+
+    <Fact>
+    Public Sub F6_PrintsTheListOnThePrinter()
+        Dim dir As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
+        Directory.CreateDirectory(dir)
+        Dim before As String() = Directory.GetFiles(dir)
+        Screen.Run(Sub(s)
+                       s.Type(s.Form.txtKYAKU, "1001")
+                       s.Dialogs.Add(Function(f)
+                                         Dim ok As Button = Screen.All(Of Button)(f).FirstOrDefault(Function(b) b.Text = "OK")
+                                         If ok Is Nothing OrElse Not Screen.All(Of ComboBox)(f).Any() Then Return False
+                                         ok.PerformClick()
+                                         Return True
+                                     End Function)
+                       s.Key(Keys.F6)
+                       Assert.Empty(s.Dialogs)
+                   End Sub)
+        Dim printed As String = Nothing
+        For i As Integer = 1 To 60
+            printed = Directory.GetFiles(dir).Except(before).FirstOrDefault()
+            If printed IsNot Nothing AndAlso New FileInfo(printed).Length > 0 Then Exit For
+            Threading.Thread.Sleep(500)
+        Next
+        Threading.Thread.Sleep(500)
+        Dim text As String = Run("pdftotext", "-layout " & printed & " -")
+        For Each part In {"契約単価一覧", "顧客 : 1001 得意先Ａ", "4900000000001", "2026/01/01"}
+            Assert.Contains(part, text)
+        Next
+    End Sub
 End Class
