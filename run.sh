@@ -20,10 +20,9 @@ if ! "$BIN/pg_isready" -h localhost -p $PORT -q; then
 fi
 
 # A printer (F6, F9): Debian's cups-pdf writes each job as a PDF into ~/PDF.
-if ! lpstat -p PDF >/dev/null 2>&1 && [ -x /usr/sbin/cupsd ] && [ "$(id -u)" = 0 ]; then
-  lpstat -r >/dev/null 2>&1 || /usr/sbin/cupsd
-  for i in $(seq 20); do lpstat -r >/dev/null 2>&1 && break; sleep 0.5; done
-  lpadmin -p PDF -v cups-pdf:/ -E -m lsb/usr/cups-pdf/CUPS-PDF_opt.ppd 2>/dev/null && lpadmin -d PDF
+if [ -x /usr/sbin/cupsd ] && [ "$(id -u)" = 0 ]; then
+  lpstat -r 2>/dev/null | grep -q "scheduler is running" || { /usr/sbin/cupsd; sleep 2; }
+  lpstat -p PDF >/dev/null 2>&1 || { lpadmin -p PDF -v cups-pdf:/ -E -m lsb/usr/cups-pdf/CUPS-PDF_opt.ppd && lpadmin -d PDF; } 2>/dev/null
 fi
 
 db=h0535mt
