@@ -119,7 +119,7 @@ Namespace GrapeCity.ActiveReports
         Public Sub DrawText(ByVal f As ReportField) Implements IPageCanvas.DrawText
             Using fnt As New Font("IPAGothic", f.FontSize * msngZoom, If(f.Bold, FontStyle.Bold, FontStyle.Regular), GraphicsUnit.Point)
                 Dim sz As SizeF = g.MeasureString(f.Text, fnt)
-                Dim r As New RectangleF(mptOrigin.X + f.Bounds.X * msngTextScale, mptOrigin.Y + f.Bounds.Y * msngTextScale, f.Bounds.Width * msngTextScale, f.Bounds.Height * msngTextScale)
+                Dim r As RectangleF = Place(f.Bounds, msngTextScale)
                 Dim x As Single = If(f.Align = StringAlignment.Far, r.Right - sz.Width, If(f.Align = StringAlignment.Center, r.X + (r.Width - sz.Width) / 2, r.X))
                 g.DrawString(f.Text, fnt, Brushes.Black, x, r.Y + (r.Height - sz.Height) / 2)
             End Using
@@ -130,9 +130,10 @@ Namespace GrapeCity.ActiveReports
             g.DrawLine(Pens.Black, r.Left, r.Top, r.Right, r.Top)
         End Sub
 
-        ''' <summary>A rectangle in points on the page, in the Graphics' units.</summary>
-        Public Function Place(ByVal r As RectangleF) As RectangleF
-            Return New RectangleF(mptOrigin.X + r.X * msngScale, mptOrigin.Y + r.Y * msngScale, r.Width * msngScale, r.Height * msngScale)
+        ''' <summary>A rectangle in points on the page, in the Graphics' units (sngScale of them a point, else the canvas's).</summary>
+        Public Function Place(ByVal r As RectangleF, Optional ByVal sngScale As Single = 0) As RectangleF
+            If sngScale = 0 Then sngScale = msngScale
+            Return New RectangleF(mptOrigin.X + r.X * sngScale, mptOrigin.Y + r.Y * sngScale, r.Width * sngScale, r.Height * sngScale)
         End Function
     End Class
 
