@@ -75,6 +75,13 @@ Namespace frmMASTER_GET
             MyBase.OnShown(e)
         End Sub
 
+        ''' <summary>Hands the focus back to the caller's field before ShowDialog returns (Mono does it only later).</summary>
+        Protected Overrides Sub OnFormClosed(ByVal e As FormClosedEventArgs)
+            MyBase.OnFormClosed(e)
+            Dim frmCaller As Form = If(Owner, Application.OpenForms.Cast(Of Form).LastOrDefault())
+            If frmCaller IsNot Nothing AndAlso frmCaller.ActiveControl IsNot Nothing Then frmCaller.ActiveControl.Focus()
+        End Sub
+
         Private Sub Pick()
             If lstMaster.SelectedItems.Count = 0 Then Exit Sub
             mlngOutCD = CLng(lstMaster.SelectedItems(0).Text)

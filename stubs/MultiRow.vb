@@ -3,6 +3,8 @@
 ' above it; new rows take the template cells' values.
 Imports System.ComponentModel
 Imports System.Globalization
+Imports System.Reflection
+Imports System.Windows.Forms.VisualStyles
 
 Namespace GrapeCity.Win.MultiRow
 
@@ -254,6 +256,8 @@ Namespace GrapeCity.Win.MultiRow
             ColumnHeadersDefaultCellStyle.WrapMode = DataGridViewTriState.True
             ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             SelectionMode = DataGridViewSelectionMode.CellSelect
+            ' Mono lays its scroll bar out only on a layout, not when it comes to show it.
+            AddHandler VerticalScrollBar.VisibleChanged, Sub() PerformLayout()
         End Sub
 
         Public Shadows WriteOnly Property DefaultCellStyle As CellStyle
@@ -375,12 +379,14 @@ Namespace GrapeCity.Win.MultiRow
             End If
         End Sub
 
-        Protected Overrides Sub OnCellFormatting(ByVal e As DataGridViewCellFormattingEventArgs)
-            If TypeOf Columns(e.ColumnIndex).Tag Is CheckBoxCell Then
-                e.Value = Val(CStr(e.Value)) <> 0
-                e.FormattingApplied = True
-            End If
-            MyBase.OnCellFormatting(e)
+        ''' <summary>A check box cell shows checked while its value is not 0 (Mono's own shows only Boolean values).</summary>
+        Protected Overrides Sub OnCellPainting(ByVal e As DataGridViewCellPaintingEventArgs)
+            MyBase.OnCellPainting(e)
+            If e.RowIndex < 0 OrElse e.ColumnIndex < 0 OrElse TypeOf Columns(e.ColumnIndex).Tag IsNot CheckBoxCell Then Exit Sub
+            e.Paint(e.ClipBounds, e.PaintParts And Not DataGridViewPaintParts.ContentForeground)
+            CheckBoxRenderer.DrawCheckBox(e.Graphics, New Point(e.CellBounds.X + (e.CellBounds.Width - 13) \ 2, e.CellBounds.Y + (e.CellBounds.Height - 13) \ 2),
+                If(Val(CStr(e.Value)) <> 0, CheckBoxState.CheckedNormal, CheckBoxState.UncheckedNormal))
+            e.Handled = True
         End Sub
 
         ''' <summary>A numeric cell takes a number within its Minimum and Maximum, else keeps its value.</summary>
@@ -409,7 +415,18 @@ Namespace GrapeCity.Win.MultiRow
 
         Protected Overrides Function ProcessDataGridViewKey(ByVal e As KeyEventArgs) As Boolean
             If ShortcutKeyManager.NextCellKeys.Contains(e.KeyData) AndAlso MoveToNextCell() Then Return True
-            Return MyBase.ProcessDataGridViewKey(e)
+            Dim blnDone As Boolean = MyBase.ProcessDataGridViewKey(e)
+            If e.KeyData = Keys.Escape Then Focus()     ' Mono's CancelEdit leaves the focus on the hidden edit box
+            Return blnDone
+        End Function
+
+        ''' <summary>A key pressed while a cell is being edited reaches the form's KeyPreview first, as outside the edit (Mono's grid keeps it).</summary>
+        Protected Overrides Function ProcessKeyPreview(ByRef m As Message) As Boolean
+            If m.Msg = &H100 AndAlso IsCurrentCellInEditMode AndAlso Parent IsNot Nothing Then
+                Dim args() As Object = {m}
+                If CBool(GetType(Control).GetMethod("ProcessKeyPreview", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Parent, args)) OrElse Not IsCurrentCellInEditMode Then Return True
+            End If
+            Return MyBase.ProcessKeyPreview(m)
         End Function
 
         ''' <summary>Ends the edit and moves to the next cell that is a tab stop and selectable, on to the next row.</summary>

@@ -18,6 +18,18 @@ Public Class KeyTests
     End Sub
 
     <Fact>
+    Public Sub FunctionKey_ReachesTheForm_WhileACellIsEditedAndAfterEscape()
+        Screen.Run(Sub(s)
+                       For Each typed As Keys() In {({Keys.F3}), ({Keys.Escape, Keys.F3})}
+                           s.Type(s.Form.txtKYAKU, "1001")
+                           s.Grid.BeginEdit(True)
+                           Array.ForEach(typed, AddressOf s.Press)
+                           Assert.True(s.Form.txtKYAKU.Enabled, typed.Last().ToString())
+                       Next
+                   End Sub)
+    End Sub
+
+    <Fact>
     Public Sub StaffChange_TakesTheRightPasswordAndRefusesAWrongOne()
         Screen.Run(Sub(s)
                        s.Dialogs.AddRange({Pick(2), Password("1"), Pick(0)})
@@ -65,9 +77,10 @@ Public Class KeyTests
                        Assert.Equal({"2", "テスト支店"}, {s.Form.txtTenpo.Text, s.Form.lblTenpoNM.Text})
                        s.Type(s.Form.txtTenpo, "1")
                        s.Form.txtKYAKU.Focus()
-                       s.Dialogs.Add(Pick(1002))
+                       s.Dialogs.Add(Pick(1001))
                        s.Key(Keys.Home)
-                       Assert.Equal({"1002", "得意先Ｂ"}, {s.Form.txtKYAKU.Text, s.Form.lblKyakuNM.Text})
+                       Assert.Equal({"1001", "得意先Ａ"}, {s.Form.txtKYAKU.Text, s.Form.lblKyakuNM.Text})
+                       Assert.Equal("4900000000001", s.Cell(0, "JAN"))
                    End Sub)
     End Sub
 End Class

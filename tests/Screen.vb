@@ -114,6 +114,14 @@ Friend Class Screen
         Pump()
     End Sub
 
+    ''' <summary>A key typed on the keyboard: the message loop's path to the focused control.</summary>
+    Public Sub Press(ByVal key As Keys)
+        Dim ctl As Control = All(Of Control)(Form).First(Function(c) c.Focused)
+        Dim m As Message = Message.Create(ctl.Handle, &H100, New IntPtr(key), IntPtr.Zero)
+        If Not ctl.PreProcessMessage(m) Then ctl.GetType().GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, {m})
+        Pump()
+    End Sub
+
     ''' <summary>Types text into a box and leaves it, as the Tab key would.</summary>
     Public Sub Type(ByVal box As TextBox, ByVal text As String)
         box.Focus()
