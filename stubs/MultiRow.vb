@@ -420,7 +420,7 @@ Namespace GrapeCity.Win.MultiRow
             Return blnDone
         End Function
 
-        ''' <summary>A key pressed while a cell is being edited reaches the form's KeyPreview first, as outside the edit (Mono's grid keeps it).</summary>
+        ''' <summary>A key pressed while a cell is being edited reaches the form's KeyPreview first and once, as outside the edit (Mono's grid keeps it).</summary>
         Protected Overrides Function ProcessKeyPreview(ByRef m As Message) As Boolean
             If m.Msg = &H100 AndAlso IsCurrentCellInEditMode AndAlso Parent IsNot Nothing Then
                 Dim args() As Object = {m}
