@@ -636,7 +636,7 @@ Public Class mFrmH0535MT
     ''' <summary>
     ''' Replaces every contract price for this company, store and customer. The existing rows are
     ''' deleted, then the grid rows are inserted, all in one transaction. Commit happens only if
-    ''' both steps succeed.
+    ''' both steps succeed; otherwise the transaction is rolled back.
     ''' </summary>
     Private Sub subSIFT_MF_Out_Main()
 
@@ -685,6 +685,7 @@ Public Class mFrmH0535MT
                 mTranOracle.Commit()
                 gobjCommDB.psbログ出力(gstrPGMID & ",契約単価を登録しました。" & ",店舗 : " & Format(intTenpo, "0") & ",顧客 : " & Format(lngKyaku, "0") & ",件数 : " & Format(.gintMax, "0") & " 担当者:" & CStr(glngIni担当者))
             Else
+                mTranOracle.Rollback()
                 gobjCommDB.psbログ出力(gstrPGMID & ",契約単価を登録できませんでした。" & ",店舗 : " & Format(intTenpo, "0") & ",顧客 : " & Format(lngKyaku, "0") & " 担当者:" & CStr(glngIni担当者))
             End If
 
@@ -879,9 +880,9 @@ Public Class mFrmH0535MT
             Case "STDATE1"
                 strDate = Replace(MrsTANKA.Item(intRow, strColNm).Value, "/", "")
 
-                ' Zero is stored as 0000/00/00 without the date check, because IsDate would reject
-                ' it.
-                If IsNumeric(strDate) AndAlso CInt(strDate) = 0 Then
+                ' Zero or an empty cell is stored as 0000/00/00 without the date check, because IsDate
+                ' would reject it.
+                If strDate = "" OrElse IsNumeric(strDate) AndAlso CInt(strDate) = 0 Then
                     MrsTANKA.Item(intRow, "STDATE1").Value = "0000/00/00"
                 ElseIf IsNumeric(strDate) Then
                     intDate = FncDATE_SetUp(CInt(strDate))

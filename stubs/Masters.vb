@@ -128,13 +128,13 @@ Namespace clsTANKA
             End Try
         End Function
 
-        ''' <summary>Deletes the prices in the store and customer ranges inside mtrnOracle; rolls back on failure.</summary>
+        ''' <summary>Deletes the prices in the store and customer ranges inside mtrnOracle; False on failure, and the caller, who began mtrnOracle, ends it.</summary>
         Public Function FncTANKA_Delete() As Boolean
             Return InTransaction(Sub() mcnnMate.Command("DELETE FROM tanka WHERE kaisya = @p0 AND (NOT @p1 OR tenpo BETWEEN @p2 AND @p3) AND (NOT @p4 OR kyaku BETWEEN @p5 AND @p6)",
                 mintKAISYA, mblnTenpo, mintTenpoS, mintTenpoE, mblnKyaku, mlngKyakuS, mlngKyakuE).ExecuteNonQuery())
         End Function
 
-        ''' <summary>Inserts the first gintMax rows of the arrays inside mtrnOracle; rolls back on failure.</summary>
+        ''' <summary>Inserts the first gintMax rows of the arrays inside mtrnOracle; False on failure, and the caller, who began mtrnOracle, ends it.</summary>
         Public Function FncTANKA_Insert配列() As Boolean
             Return InTransaction(
                 Sub()
@@ -152,7 +152,6 @@ Namespace clsTANKA
                 work()
                 Return True
             Catch ex As Exception
-                mtrnOracle.Rollback()
                 Return False
             End Try
         End Function

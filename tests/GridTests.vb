@@ -19,7 +19,8 @@ Public Class GridTests
         Screen.Run(Sub(s)
                        s.Type(s.Form.txtKYAKU, "1002")
                        For Each entry In {({"5", Format(Now, "yyyy/MM") & "/05"}), ({"1231", Format(Now, "yyyy") & "/12/31"}),
-                                          ({"270115", "2027/01/15"}), ({"20280229", "2028/02/29"}), ({"0", "0000/00/00"})}
+                                          ({"270115", "2027/01/15"}), ({"20280229", "2028/02/29"}), ({"abc", "2028/02/29"}), ({"0", "0000/00/00"}),
+                                          ({"5", Format(Now, "yyyy/MM") & "/05"}), ({"", "0000/00/00"})}
                            s.Edit(0, "STDATE1", entry(0))
                            Assert.Equal(entry(1), s.Cell(0, "STDATE1"))
                        Next
@@ -30,7 +31,7 @@ Public Class GridTests
                        Assert.Equal("2027/03/01", s.Cell(0, "EDDATE1"))
                        s.Edit(0, "EDDATE1", "99999999")
                        Assert.Equal("9999/99/99", s.Cell(0, "EDDATE1"))
-                       Assert.Equal({"日付を入力してください", "日付を入力してください"}, s.Messages)
+                       Assert.Equal(Enumerable.Repeat("日付を入力してください", 3), s.Messages)
                    End Sub)
     End Sub
 

@@ -62,7 +62,7 @@ Public Class MasterTests
     End Sub
 
     <Fact>
-    Public Sub F12_FailedInsert_LeavesTheOldRows()
+    Public Sub F12_FailedInsert_LeavesTheOldRowsAndTheNextSaveWorks()
         Screen.Run(Sub(s)
                        s.Type(s.Form.txtKYAKU, "1001")
                        gblnDisp = True
@@ -73,6 +73,10 @@ Public Class MasterTests
                                     Screen.Sql("SELECT string_agg(jan || ':' || btanka1, ',' ORDER BY jan) FROM tanka WHERE kyaku = 1001"))
                        s.Type(s.Form.txtKYAKU, "1001")
                        Assert.Equal({"4900000000001", "4900000000002", "0"}, {s.Cell(0, "JAN"), s.Cell(1, "JAN"), s.Cell(2, "JAN")})
+                       s.Edit(0, "BTANKA1", "85")
+                       s.Key(Keys.F12)
+                       Assert.Equal("4900000000001:85,4900000000002:180",
+                                    Screen.Sql("SELECT string_agg(jan || ':' || btanka1, ',' ORDER BY jan) FROM tanka WHERE kyaku = 1001"))
                    End Sub)
     End Sub
 End Class
