@@ -28,7 +28,7 @@ Partial Class mFrmH0535MT
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.lblKyakuNM = New System.Windows.Forms.Label()
         Me.txtKYAKU = New NnsTextBox.NnsTextBox()
-        Me.lbl特売CD = New System.Windows.Forms.Label()
+        Me.lblKyakuCD = New System.Windows.Forms.Label()
         Me.txtTenpo = New NnsTextBox.NnsTextBox()
         Me.lblTenpoNM = New System.Windows.Forms.Label()
         Me.lblTenpoCD = New System.Windows.Forms.Label()
@@ -71,7 +71,7 @@ Partial Class mFrmH0535MT
         Me.Panel1.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.Panel1.Controls.Add(Me.lblKyakuNM)
         Me.Panel1.Controls.Add(Me.txtKYAKU)
-        Me.Panel1.Controls.Add(Me.lbl特売CD)
+        Me.Panel1.Controls.Add(Me.lblKyakuCD)
         Me.Panel1.Controls.Add(Me.txtTenpo)
         Me.Panel1.Controls.Add(Me.lblTenpoNM)
         Me.Panel1.Controls.Add(Me.lblTenpoCD)
@@ -121,17 +121,17 @@ Partial Class mFrmH0535MT
         Me.txtKYAKU.Text = "1234567890"
         Me.txtKYAKU.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
-        'lbl特売CD
+        'lblKyakuCD
         '
-        Me.lbl特売CD.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-        Me.lbl特売CD.Font = New System.Drawing.Font("ＭＳ ゴシック", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.lbl特売CD.ImageAlign = System.Drawing.ContentAlignment.MiddleRight
-        Me.lbl特売CD.Location = New System.Drawing.Point(24, 30)
-        Me.lbl特売CD.Name = "lbl特売CD"
-        Me.lbl特売CD.Size = New System.Drawing.Size(96, 22)
-        Me.lbl特売CD.TabIndex = 15
-        Me.lbl特売CD.Text = "顧客ｺｰﾄﾞ*:"
-        Me.lbl特売CD.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.lblKyakuCD.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lblKyakuCD.Font = New System.Drawing.Font("ＭＳ ゴシック", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.lblKyakuCD.ImageAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.lblKyakuCD.Location = New System.Drawing.Point(24, 30)
+        Me.lblKyakuCD.Name = "lblKyakuCD"
+        Me.lblKyakuCD.Size = New System.Drawing.Size(96, 22)
+        Me.lblKyakuCD.TabIndex = 15
+        Me.lblKyakuCD.Text = "顧客ｺｰﾄﾞ*:"
+        Me.lblKyakuCD.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'txtTenpo
         '
@@ -240,7 +240,7 @@ Partial Class mFrmH0535MT
     Private WithEvents MrsTANKA As GrapeCity.Win.MultiRow.GcMultiRow
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents txtKYAKU As NnsTextBox.NnsTextBox
-    Friend WithEvents lbl特売CD As System.Windows.Forms.Label
+    Friend WithEvents lblKyakuCD As System.Windows.Forms.Label
     Friend WithEvents txtTenpo As NnsTextBox.NnsTextBox
     Friend WithEvents lblTenpoNM As System.Windows.Forms.Label
     Friend WithEvents lblTenpoCD As System.Windows.Forms.Label

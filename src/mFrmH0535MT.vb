@@ -128,7 +128,7 @@ Public Class mFrmH0535MT
             gstrIni端末名称 = gobjCommDB.Xml初期設定.Xml端末名称
 
             glngIni担当者 = CLng(gobjCommDB.Xml初期設定.Xml担当者)                '担当者
-            gintInt複数起動 = CInt(gobjCommDB.Xml初期設定.Xml複数起動)            '複数起動フラグ
+            gintIni複数起動 = CInt(gobjCommDB.Xml初期設定.Xml複数起動)            '複数起動フラグ
 
             gstrIniオラクル = gobjCommDB.Xml初期設定.Xmlオラクル                    'オラクルフォルダ
             gstrIniCSV_READ_PATH = gobjCommDB.Xml初期設定.XmlCSV_READ_PATH          'ＣＳＶ読込みPath
@@ -387,7 +387,7 @@ Public Class mFrmH0535MT
 
                     ' Each output key rebuilds gdtbPrint from the grid first. If there are no live
                     ' rows, nothing is output.
-                    If mdecRec_Cnt > 0 Then
+                    If gintRec_Cnt > 0 Then
                         '@表示
                         gintPrintType = 1
                         ' gintPrintType is set just before the report form opens: 1 for this
@@ -404,7 +404,7 @@ Public Class mFrmH0535MT
                     subプリント実行処理()
 
                     '即プリント実行呼出
-                    If mdecRec_Cnt > 0 Then
+                    If gintRec_Cnt > 0 Then
                         With gobjCommDB
                             If .FncGET_MSG(24, 24) = True Then
                                 CntFP.mcntFPstrMsg = .mstrMsg_1
@@ -434,7 +434,7 @@ Public Class mFrmH0535MT
                     '即プリント実行処理
                     subプリント実行処理()
 
-                    If mdecRec_Cnt > 0 Then
+                    If gintRec_Cnt > 0 Then
                         With gobjCommDB
                             If .FncGET_MSG(28, 28) = True Then
                                 CntFP.mcntFPstrMsg = .mstrMsg_1
@@ -443,7 +443,7 @@ Public Class mFrmH0535MT
                         CntFP.cntsubFP_Disp(5)
 
                         Dim intReturn As Integer
-                        intReturn = subPDFFile_Out()
+                        intReturn = fncPDFFile_Out()
 
                         ' The report form is opened only when a PDF file was chosen, that is, when
                         ' the status is 0.
@@ -470,7 +470,7 @@ Public Class mFrmH0535MT
                     'プリント実行
                     subプリント実行処理()
 
-                    If mdecRec_Cnt > 0 Then
+                    If gintRec_Cnt > 0 Then
                         'ＣＳＶ書出
                         subＣＳＶ書出処理()
                     Else
@@ -482,7 +482,7 @@ Public Class mFrmH0535MT
                 Case 12     'F12 実行
 
                     '処理実行
-                    subSIFT_MF_OUT()
+                    subTANKA_MF_OUT()
 
                     'クリア後初期
                     subInitializationScreen(e)
@@ -580,13 +580,13 @@ Public Class mFrmH0535MT
 
         ' Sorts the rows by JAN by copying them through the DefaultView into a clone. The clone
         ' keeps the same schema, so later calls still find the columns.
-        Dim dvSotr As DataView = gdtbPrint.DefaultView
+        Dim dvSort As DataView = gdtbPrint.DefaultView
 
         Dim dtSort As DataTable = gdtbPrint.Clone
 
-        dvSotr.Sort = "JAN"
+        dvSort.Sort = "JAN"
 
-        For Each drItem As DataRowView In dvSotr
+        For Each drItem As DataRowView In dvSort
             dtSort.ImportRow(drItem.Row)
         Next
 
@@ -595,7 +595,7 @@ Public Class mFrmH0535MT
         gdtbPrint = dtSort
 
         ' Callers produce output only when this count is above zero.
-        mdecRec_Cnt = gdtbPrint.Rows.Count
+        gintRec_Cnt = gdtbPrint.Rows.Count
 
     End Sub
     Private Sub subPrintDataTable_Set()
@@ -608,7 +608,7 @@ Public Class mFrmH0535MT
         gdtbPrint.Columns.Add("CTANKA1", GetType(Decimal))
     End Sub
 
-    Private Sub subSIFT_MF_OUT()
+    Private Sub subTANKA_MF_OUT()
 
         Dim strMsg As String
         Dim result As System.Windows.Forms.DialogResult
@@ -624,11 +624,11 @@ Public Class mFrmH0535MT
             ' at all.
             If result <> System.Windows.Forms.DialogResult.No Then  'Noで無い？
 
-                subSIFT_MF_Out_Main()           'メイン処理
+                subTANKA_MF_Out_Main()           'メイン処理
 
             End If
         Else
-            subSIFT_MF_Out_Main()           'メイン処理
+            subTANKA_MF_Out_Main()           'メイン処理
         End If
 
 
@@ -638,7 +638,7 @@ Public Class mFrmH0535MT
     ''' deleted, then the grid rows are inserted, all in one transaction. Commit happens only if
     ''' both steps succeed; otherwise the transaction is rolled back.
     ''' </summary>
-    Private Sub subSIFT_MF_Out_Main()
+    Private Sub subTANKA_MF_Out_Main()
 
         Dim blnCommit As Boolean = True
         Dim intTenpo As Integer
@@ -699,7 +699,7 @@ Public Class mFrmH0535MT
 
         Dim intRow As Integer
         Dim intTenpo As Integer
-        Dim intJAN As Long
+        Dim lngJAN As Long
         Dim lngKyaku As Long
         Dim intTankaCount As Integer
 
@@ -718,9 +718,9 @@ Public Class mFrmH0535MT
             For intRow = 0 To MrsTANKA.RowCount - 1
                 If CInt(MrsTANKA.Item(intRow, "chkDelete").Value) = 0 Then
 
-                    intJAN = MrsTANKA.Item(intRow, "JAN").Value
+                    lngJAN = MrsTANKA.Item(intRow, "JAN").Value
 
-                    If intJAN <> 0 Then
+                    If lngJAN <> 0 Then
 
                         intTankaCount = intTankaCount + 1
 
@@ -1138,7 +1138,7 @@ Public Class mFrmH0535MT
             If .fncKmf_Check Then
                 strKyaku_Nm = .mstrKmf_Name
 
-                subSIFT_MF_GET()
+                subTANKA_MF_GET()
             Else
                 strKyaku_Nm = "顧客未登録"
             End If
@@ -1474,7 +1474,7 @@ Public Class mFrmH0535MT
     ''' <summary>
     ''' Reads the saved prices for the current store and customer into gdtbTANKA and shows them.
     ''' </summary>
-    Private Sub subSIFT_MF_GET()
+    Private Sub subTANKA_MF_GET()
 
         Dim intTenpo As Integer
         Dim lngKyaku As Long
@@ -1568,7 +1568,7 @@ Public Class mFrmH0535MT
     ''' Reuses the CSV file-dialog settings of gobjCommDB to choose the PDF file name. Returns the
     ''' dialog status: 0 means a file was chosen and 1 means cancelled.
     ''' </summary>
-    Private Function subPDFFile_Out() As Integer
+    Private Function fncPDFFile_Out() As Integer
 
         'タイトルセット
         gobjCommDB.mstrCSV_Write_Title = Replace(Replace(gHeaderTitle, "　", ""), " ", "") & "ＰＤＦ書出し"

@@ -49,7 +49,7 @@ Public Class mFrmRptPrint
     ''' <param name="e"></param>
     Private Sub mFrmRptPrint_get_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        Dim Frm As RptH0535MT_Out
+        Dim Rpt As RptH0535MT_Out
         Dim strPrinterName As String
         Dim objth As Thread
         Dim blnFlg As Boolean
@@ -60,7 +60,7 @@ Public Class mFrmRptPrint
 
         ' The sequence is fetched once, before the branch, so every log line below carries the
         ' same number.
-        Call gobjCommDB.pfcGetRrinrSEQ_999()
+        Call gobjCommDB.pfcGetPrintSEQ_999()
 
         Select Case gintPrintType
             Case 1
@@ -81,18 +81,18 @@ Public Class mFrmRptPrint
 
             Case 2
                 '帳票即印字
-                Frm = New RptH0535MT_Out
+                Rpt = New RptH0535MT_Out
 
                 ' Set to True only when the INI printer name is found among the installed
                 ' printers.
                 blnFlg = False
                 'レポートのドキュメントを画面上に表示する場合
-                Viewer1.Document = Frm.Document
+                Viewer1.Document = Rpt.Document
 
                 'INIファイルに指定がない場合は，システムデフォルトのプリンターで印刷する
                 If gstrIniプリンター = "" Or gstrIniプリンター = "NON" Then
-                    Frm.Run(False)
-                    PrintExtension.Print(Frm.Document, True, True, False)
+                    Rpt.Run(False)
+                    PrintExtension.Print(Rpt.Document, True, True, False)
                 Else
                     'INIファイルに指定がある場合は，PrinterName属性を設定する
                     '指定されたプリンター名が取得できた場合，そのプリンタのプロパティから印刷を行う
@@ -100,17 +100,17 @@ Public Class mFrmRptPrint
                         ' The name must equal an installed printer name exactly, or the default
                         ' printer is used below.
                         If strPrinterName = gstrIniプリンター Then '
-                            Frm.Document.Printer.PrinterName = gstrIniプリンター
-                            Frm.Run(False)
-                            PrintExtension.Print(Frm.Document, False, False, False)
+                            Rpt.Document.Printer.PrinterName = gstrIniプリンター
+                            Rpt.Run(False)
+                            PrintExtension.Print(Rpt.Document, False, False, False)
                             blnFlg = True
                             Exit For
                         End If
                     Next
                     If blnFlg = False Then
                         'INIファイルに指定されたプリンターがない場合、システムデフォルトのプリンターで印刷する
-                        Frm.Run(False)
-                        PrintExtension.Print(Frm.Document, True, True, False)
+                        Rpt.Run(False)
+                        PrintExtension.Print(Rpt.Document, True, True, False)
                     End If
                 End If
 
@@ -123,13 +123,13 @@ Public Class mFrmRptPrint
 
             Case 3
 
-                Frm = New RptH0535MT_Out
+                Rpt = New RptH0535MT_Out
 
-                Viewer1.Document = Frm.Document
+                Viewer1.Document = Rpt.Document
                 ' The report runs before export so the document has pages to write.
-                Frm.Run()
+                Rpt.Run()
                 'PDF形式で出力する
-                PdfExport1.Export(Frm.Document, gobjCommDB.mstrCSV_Write_File_Name)
+                PdfExport1.Export(Rpt.Document, gobjCommDB.mstrCSV_Write_File_Name)
 
                 Call Me.Close()
 
@@ -143,13 +143,13 @@ Public Class mFrmRptPrint
 
 #Region "帳票プレビュー用スレッド"
 
-    Public Delegate Sub CreatereportDelegate()
+    Public Delegate Sub CreateReportDelegate()
 
     ''' <summary>
     ''' サブスレッド
     ''' </summary>
     Private Sub Thread1()
-        Me.Viewer1.Invoke(New CreatereportDelegate(AddressOf subCreateRun))
+        Me.Viewer1.Invoke(New CreateReportDelegate(AddressOf subCreateRun))
     End Sub
 
     ''' <summary>
@@ -157,17 +157,17 @@ Public Class mFrmRptPrint
     ''' </summary>
     Private Sub subCreateRun()
 
-        Dim Frm As RptH0535MT_Out
+        Dim Rpt As RptH0535MT_Out
 
         'レポートのドキュメントを画面上に表示する場合
-        Frm = New RptH0535MT_Out
-        Viewer1.Document = Frm.Document
+        Rpt = New RptH0535MT_Out
+        Viewer1.Document = Rpt.Document
 
         ' gintIniTotalPage = 1 calls Run(True); any other value calls Run().
         If gintIniTotalPage = 1 Then
-            Frm.Run(True)
+            Rpt.Run(True)
         Else
-            Frm.Run()
+            Rpt.Run()
         End If
 
     End Sub
@@ -176,7 +176,7 @@ Public Class mFrmRptPrint
 
     Private Sub rptmFrmRptPrint_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
 
-        Dim tioolSTR As ToolStrip
+        Dim toolSTR As ToolStrip
 
         '最大化・最小化ボタン共に表示しない
         With Me
@@ -189,12 +189,12 @@ Public Class mFrmRptPrint
         End With
 
         'プレビュー・印刷ボタンを追加
-        tioolSTR = Viewer1.Toolbar.ToolStrip
+        toolSTR = Viewer1.Toolbar.ToolStrip
 
         ' btn2 is added first, so Print sits before Exit on the toolbar. Shown fires once, so the
         ' buttons are not added twice.
-        tioolSTR.Items.Add(btn2)
-        tioolSTR.Items.Add(btn1)
+        toolSTR.Items.Add(btn2)
+        toolSTR.Items.Add(btn1)
 
     End Sub
     Private WithEvents btn1 As New ToolStripButton("F1 終了")

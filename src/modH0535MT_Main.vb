@@ -104,7 +104,7 @@ Module modH0535MT_Main
     '帳票プレビューか帳票印刷か即印字か
     Public gintPrintType As Integer
     '件数設定処理用
-    Public mdecRec_Cnt As Integer
+    Public gintRec_Cnt As Integer
     Public gstrSTDate1B As String
     Public gstrEDDate1B As String
     Public gintTenpo As Integer
@@ -127,7 +127,7 @@ Module modH0535MT_Main
     ''' Written to the output log with format "####0", so 0 logs as "0" with no padding.
     ''' </summary>
     Public glngIni担当者 As Long                          '担当者ＣＤ
-    Public gintInt複数起動 As Integer                     '複数起動
+    Public gintIni複数起動 As Integer                     '複数起動
 
     Public gstrIniオラクル As String                      'オラクル使用
     ''' <summary>

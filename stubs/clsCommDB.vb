@@ -103,7 +103,7 @@ Namespace clsCommDB
         End Sub
 
         ''' <summary>Takes the next document number from the sequence print_seq_999.</summary>
-        Public Sub pfcGetRrinrSEQ_999()
+        Public Sub pfcGetPrintSEQ_999()
             mintPrintSEQ_999 = CInt(mcnnMate.Command("SELECT nextval('print_seq_999')").ExecuteScalar())
         End Sub
 
