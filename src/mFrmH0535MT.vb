@@ -163,8 +163,6 @@ Public Class mFrmH0535MT
 
             End With
 
-            Dim intI As Integer = 0
-
 
         Catch ex As Exception
         End Try
@@ -264,16 +262,15 @@ Public Class mFrmH0535MT
             mblnChk_Cancel = False              '初期化
 
             '担当者取消
-            Dim blnCheckx As Boolean
             ' At startup the staff code from the settings is checked without asking for a
             ' password.
-            subGetTanto(blnCheckx)     '担当者
+            subGetTanto(False)     '担当者
             CntHP.mcntHP_NAME(8) = CStr(glngIni担当者)
 
             ' Repeats until the header holds a staff code above zero. CLng reads the header text,
             ' so that slot must hold a number.
             Do While CLng(CntHP.mcntHP_NAME(8)) <= 0
-                subGetTanto(blnCheckx)     '担当者
+                subGetTanto(False)     '担当者
             Loop
 
             CntHP.mcntHP_Disp()
@@ -1302,10 +1299,8 @@ Public Class mFrmH0535MT
         '共通
         gobjCommDB.pfcCSV_Write_Main()
 
-        Dim strFileName As String
         Dim intStatus As Integer
 
-        strFileName = gobjCommDB.mstrCSV_Write_File_Name
         intStatus = gobjCommDB.mintCSV_Write_Status
 
         If intStatus = 0 Then       '=0出力成功
@@ -1582,10 +1577,8 @@ Public Class mFrmH0535MT
         '共通
         gobjCommDB.pfcCSV_Write_Main()
 
-        Dim strFileName As String
         Dim intStatus As Integer
 
-        strFileName = gobjCommDB.mstrCSV_Write_File_Name
         intStatus = gobjCommDB.mintCSV_Write_Status
 
         If intStatus = 0 Then       '=0出力成功
