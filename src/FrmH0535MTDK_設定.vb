@@ -26,7 +26,7 @@ Public Class FrmH0535MTDK_設定
 
             ' 画面抬頭の設定
             ' ("用途"-------1 ,,,,,,,,,10 "例"...)
-            CntHP.mcntHP_NAME(0) = "シフトマスターメンテナンス設定"
+            CntHP.mcntHP_NAME(HpAction.SCREEN_TITLE) = "シフトマスターメンテナンス設定"
             CntHP.mcntHP_Disp()
 
             '表示するボタンを指定
@@ -81,9 +81,9 @@ Public Class FrmH0535MTDK_設定
 
         Try
 
-            ' Only key 1 closes the form; keys 3 and 12 are matched through the module constants.
+            ' Only F終了 closes the form; F中止 and F実行 do nothing here.
             Select Case e
-                Case 1 : Call Me.Close()
+                Case modH0535MT_Main.F終了 : Call Me.Close()
                 Case modH0535MT_Main.F中止
                 Case modH0535MT_Main.F実行
             End Select

@@ -176,15 +176,15 @@ Public Class mFrmH0535MT
 
             'ヘッダーパネル項目名称設定
             With CntHP
-                .mcntHP_NAME(0) = "契約単価入力"
-                .mcntHP_NAME(1) = gstrPGMID
-                .mcntHP_NAME(2) = gstrVER
-                .mcntHP_NAME(3) = "店舗番号:"
-                .mcntHP_NAME(4) = CStr(gintIni店舗)
-                .mcntHP_NAME(5) = "端末番号:"
-                .mcntHP_NAME(6) = CStr(gintIni端末)
-                .mcntHP_NAME(7) = "担当者:"
-                .mcntHP_NAME(8) = CStr(glngIni担当者)
+                .mcntHP_NAME(HpAction.SCREEN_TITLE) = "契約単価入力"
+                .mcntHP_NAME(HpAction.PG_NM) = gstrPGMID
+                .mcntHP_NAME(HpAction.VERSION) = gstrVER
+                .mcntHP_NAME(HpAction.LBL_TENPO) = "店舗番号:"
+                .mcntHP_NAME(HpAction.TENPO) = CStr(gintIni店舗)
+                .mcntHP_NAME(HpAction.LBL_TNMTNO) = "端末番号:"
+                .mcntHP_NAME(HpAction.TNMTNO) = CStr(gintIni端末)
+                .mcntHP_NAME(HpAction.LBL_TANTO) = "担当者:"
+                .mcntHP_NAME(HpAction.TANTO) = CStr(glngIni担当者)
                 .mcntHP_Disp()
             End With
 
@@ -265,11 +265,11 @@ Public Class mFrmH0535MT
             ' At startup the staff code from the settings is checked without asking for a
             ' password.
             subGetTanto(False)     '担当者
-            CntHP.mcntHP_NAME(8) = CStr(glngIni担当者)
+            CntHP.mcntHP_NAME(HpAction.TANTO) = CStr(glngIni担当者)
 
             ' Repeats until the header holds a staff code above zero. CLng reads the header text,
             ' so that slot must hold a number.
-            Do While CLng(CntHP.mcntHP_NAME(8)) <= 0
+            Do While CLng(CntHP.mcntHP_NAME(HpAction.TANTO)) <= 0
                 subGetTanto(False)     '担当者
             Loop
 
@@ -366,17 +366,17 @@ Public Class mFrmH0535MT
 
         Try
             Select Case e
-                Case 1      'F1 終了 
+                Case F終了    'F1 終了 
 
                     Me.Close()
 
-                Case 3      'F3 中止
+                Case F中止    'F3 中止
                     subInitializationScreen(e)
 
                     '初期画面表示
                     Sub初期画面()
 
-                Case 5      'F5 表示
+                Case F印字    'F5 表示
                     If fnc実行条件チェック() = False Then Exit Sub
 
                     'プリント実行
@@ -394,7 +394,7 @@ Public Class mFrmH0535MT
                     End If
 
 
-                Case 6      'F6 即印字
+                Case F即印字   'F6 即印字
                     If fnc実行条件チェック() = False Then Exit Sub
 
                     '即プリント実行処理
@@ -424,7 +424,7 @@ Public Class mFrmH0535MT
                         CntFP.Refresh()
                     End If
 
-                Case 7      'F7 ＰＤＦ
+                Case FPDF   'F7 ＰＤＦ
 
                     If fnc実行条件チェック() = False Then Exit Sub
 
@@ -460,7 +460,7 @@ Public Class mFrmH0535MT
                         CntFP.cntsubFP_Disp(5)
                     End If
 
-                Case 8      'F8 ＣＳＶ
+                Case FCSV   'F8 ＣＳＶ
 
                     If fnc実行条件チェック() = False Then Exit Sub
 
@@ -476,7 +476,7 @@ Public Class mFrmH0535MT
                     End If
 
                 ' The screen is reset after the save whatever the result.
-                Case 12     'F12 実行
+                Case F実行    'F12 実行
 
                     '処理実行
                     subTANKA_MF_OUT()
@@ -487,11 +487,11 @@ Public Class mFrmH0535MT
                     '初期画面表示
                     Sub初期画面()
 
-                Case 13     '担当者
+                Case F担当    '担当者
                     mblnChk_Cancel = True           '担当者あり
                     subHome_Key_Down(0)
 
-                Case 17     '設定
+                Case F設定    '設定
 
                     Dim FrmSetting As FrmH0535MTDK_設定 = New FrmH0535MTDK_設定
 
@@ -1044,7 +1044,7 @@ Public Class mFrmH0535MT
             If mblnChk_Cancel = True Then
                 'キャンセル無し
             Else
-                lngCheck = CntHP.mcntHP_NAME(8)
+                lngCheck = CntHP.mcntHP_NAME(HpAction.TANTO)
                 gobjTanto.mintKAISYA = gintIni会社
                 gobjTanto.mlngCD = lngCheck
 
@@ -1069,7 +1069,7 @@ Public Class mFrmH0535MT
                         Call subTANTO_OK(lngCheck)
                     End If
                 Else
-                    CntHP.mcntHP_NAME(9) = "担当者未登録"
+                    CntHP.mcntHP_NAME(HpAction.TANTO_NM) = "担当者未登録"
 
                     subHome_Key_Down(0)
 
@@ -1091,8 +1091,8 @@ Public Class mFrmH0535MT
     End Sub
     Private Sub subTANTO_OK(ByVal lngTanto As Long)
         Try
-            CntHP.mcntHP_NAME(8) = lngTanto.ToString("00000")
-            CntHP.mcntHP_NAME(9) = gobjTanto.mstrTANTO_Name
+            CntHP.mcntHP_NAME(HpAction.TANTO) = lngTanto.ToString("00000")
+            CntHP.mcntHP_NAME(HpAction.TANTO_NM) = gobjTanto.mstrTANTO_Name
 
             glngIni担当者 = lngTanto
             gintIni担当Level = gobjTanto.mintLevel
@@ -1155,7 +1155,7 @@ Public Class mFrmH0535MT
     '*  更新履歴   : 
     '*********************************************************************************
     Private Sub txtTenpo_DoubleClick(sender As Object, e As EventArgs) Handles txtTenpo.DoubleClick        '画面項目ダブルクリック時
-        Call subHome_Key_Down(3)
+        Call subHome_Key_Down(C_TENPO)
     End Sub
     Private Sub txtTenpo_LostFocus(sender As Object, e As EventArgs) Handles txtTenpo.LostFocus
         lblTenpoNM.Text = FncTenpo_Nm_Get(CInt(txtTenpo.Text))
@@ -1198,15 +1198,15 @@ Public Class mFrmH0535MT
         ' Tag 0 means the staff lookup (14). Only 3, 14 and 22 open a dialog; every other tag
         ' returns here.
         If intTag = 0 Then
-            intSet = 14
+            intSet = C_TANTO
         Else
             intSet = intTag
         End If
 
         Select Case intSet
 
-            Case 3
-            Case 14
+            Case C_TENPO
+            Case C_TANTO
             Case 22
 
             Case Else
@@ -1250,13 +1250,13 @@ Public Class mFrmH0535MT
                     Select Case intSet
                         ' A staff member picked here goes through subGetTanto with the password
                         ' check switched on.
-                        Case 14
-                            CntHP.mcntHP_NAME(8) = Format(.mlngOutCD, "0")   '担当者
+                        Case C_TANTO
+                            CntHP.mcntHP_NAME(HpAction.TANTO) = Format(.mlngOutCD, "0")   '担当者
                             Call subGetTanto(True)
                             'メニュー表示
 
                             CntFP.cntsubFP_Disp(1)
-                        Case 3
+                        Case C_TENPO
                             txtTenpo.Text = Format(.mlngOutCD, "0")     '店舗
                             lblTenpoNM.Text = .mstrOutNM
                             Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
